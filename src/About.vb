@@ -1,0 +1,26 @@
+Partial Public Class About
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+    ''' <summary>
+    ''' Handles MyBase.Closing binds this despite its name; the close is not cancelled.
+    ''' </summary>
+    Private Sub SensorTest_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Me.Hide()
+    End Sub
+
+    Private Sub SensorOutputTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    End Sub
+
+    Public Sub UpdateList()
+    End Sub
+
+End Class
