@@ -24,28 +24,28 @@ Partial Public Class CalibrateAmps
         Dim I As Single
         ' Val turns the missing-key default "1" into 1 and unreadable text into 0, which the clamp
         ' raises to 0.8.
-        I = Val(GetSetting("CHG6S Viewer", "config", "Current Calibration", "1"))
+        I = Val(GetSetting("CHG4S Viewer", "config", "Current Calibration", "1"))
         I = I + 0.01
         ' Clamping after the step keeps the factor within 0.8 to 1.2; e.g. 1.20 + 0.01 stays 1.20.
         If I > 1.2 Then I = 1.2
         If I < 0.8 Then I = 0.8
         ' Two decimals drop Single drift, so 1.0099999 is stored as 1.01.
-        SaveSetting("CHG6S Viewer", "config", "Current Calibration", Format(I, "0.00"))
+        SaveSetting("CHG4S Viewer", "config", "Current Calibration", Format(I, "0.00"))
     End Sub
 
     Private Sub CalDOWN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalDOWN.Click
         Dim I As Single
-        I = Val(GetSetting("CHG6S Viewer", "config", "Current Calibration", "1"))
+        I = Val(GetSetting("CHG4S Viewer", "config", "Current Calibration", "1"))
         I = I - 0.01
         ' Same clamp: 0.80 - 0.01 stays 0.80.
         If I > 1.2 Then I = 1.2
         If I < 0.8 Then I = 0.8
-        SaveSetting("CHG6S Viewer", "config", "Current Calibration", Format(I, "0.00"))
+        SaveSetting("CHG4S Viewer", "config", "Current Calibration", Format(I, "0.00"))
     End Sub
 
 
     Private Sub CalReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalReset.Click
-        SaveSetting("CHG6S Viewer", "config", "Current Calibration", "1.00")
+        SaveSetting("CHG4S Viewer", "config", "Current Calibration", "1.00")
         MsgBox("Calibration has been Reset to factory default.", MsgBoxStyle.OKOnly + MsgBoxStyle.Information, "Charger 6S")
     End Sub
 End Class

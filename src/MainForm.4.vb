@@ -111,6 +111,7 @@ Partial Public Class MainForm
         Me.ViewGraphs = New System.Windows.Forms.MenuItem
         Me.ViewTechnical = New System.Windows.Forms.MenuItem
         Me.ViewTemp = New System.Windows.Forms.MenuItem
+        Me.CalAmps = New System.Windows.Forms.MenuItem
         Me.MenuItem3 = New System.Windows.Forms.MenuItem
         Me.HelpAbout = New System.Windows.Forms.MenuItem
         Me.HelpGraphing = New System.Windows.Forms.MenuItem
@@ -1114,7 +1115,7 @@ Partial Public Class MainForm
         'MenuItem1
         '
         Me.MenuItem1.Index = 1
-        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.ViewNotes, Me.ViewCalibration, Me.ViewMeter, Me.ViewScript, Me.ViewGraphs, Me.ViewTechnical, Me.ViewTemp})
+        Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.ViewNotes, Me.ViewCalibration, Me.ViewMeter, Me.ViewScript, Me.ViewGraphs, Me.ViewTechnical, Me.ViewTemp, Me.CalAmps})
         Me.MenuItem1.Text = "&View"
         '
         'ViewNotes
@@ -1156,6 +1157,11 @@ Partial Public Class MainForm
         Me.ViewTemp.Index = 6
         Me.ViewTemp.Text = "T&emperature Meter"
         Me.ViewTemp.Visible = False
+        '
+        'CalAmps
+        '
+        Me.CalAmps.Index = 7
+        Me.CalAmps.Text = "C&apacity Calibration"
         '
         'MenuItem3
         '

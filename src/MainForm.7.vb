@@ -14,7 +14,7 @@ Partial Public Class MainForm
 		Dim CELL12 As Single
 		Dim hh, mm As Int16
 		Dim ss As Integer
-        Dim FET2tempC, TempF As Single
+        Dim FET2tempC, TempF, TempC As Single
 
 'Determine if last data file is open and allow data edit
 
@@ -265,6 +265,7 @@ Partial Public Class MainForm
 		Else
 			FET2tempC = 1000000
 		End If
+		TempConvert(FET2tempC, TempF, TempC)
 
         TempOUT.Text = (Format(TempF, "0") + "°F")
 

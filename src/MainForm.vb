@@ -116,6 +116,7 @@ Partial Public Class MainForm
     Friend WithEvents MeterTempOUT As System.Windows.Forms.Label
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents ViewTemp As System.Windows.Forms.MenuItem
+    Friend WithEvents CalAmps As System.Windows.Forms.MenuItem
     Friend WithEvents Label20 As System.Windows.Forms.Label
 
     Private components As System.ComponentModel.IContainer

@@ -170,7 +170,7 @@ Partial Public Class MainForm
             GraphsWin.Close()
         End If
     End Sub
-    Private Sub CalAmps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CalAmps_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalAmps.Click
         CalibrateAmpsWin.Show()
         CalibrateAmpsWin.WindowState = FormWindowState.Normal
         CalibrateAmpsWin.BringToFront()

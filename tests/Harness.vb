@@ -1,5 +1,6 @@
 ' Test helpers: the viewer as MainForm.Main builds it, reached by reflection where its members are
 ' private, with settings and the data file in a folder of the test's own.
+Imports System.Collections.Generic
 Imports System.IO
 Imports System.Reflection
 Imports CHG4S
@@ -76,8 +77,49 @@ Friend Class Viewer
         Next
     End Sub
 
+    ''' <summary>A frame as ComTimer_Tick hands on a valid one: ConvertData, then UpdateViewer.</summary>
+    Public Sub Receive(ByVal Data As String)
+        [Call]("ConvertData", Data, False)
+        [Call]("UpdateViewer")
+    End Sub
+
+    Public Sub Click(ByVal Name As String)
+        Dim Target As Object = Item(Name)
+        If TypeOf Target Is MenuItem Then CType(Target, MenuItem).PerformClick() Else CType(Target, Button).PerformClick()
+        Pump()
+    End Sub
+
     Public Function Text(ByVal Name As String) As String
         Return CType(Item(Name), Control).Text
+    End Function
+
+    ''' <summary>Runs Action and answers the modal boxes it opens from a timer, as a user would:
+    ''' types FileName into a file dialog's name box, then clicks the button labelled Button.
+    ''' Returns the texts of the message boxes answered.</summary>
+    Public Shared Function Answer(ByVal Button As String, ByVal Action As Action, Optional ByVal FileName As String = Nothing) As List(Of String)
+        Dim Seen As New List(Of String)
+        Dim T As New Timer With {.Interval = 50}
+        AddHandler T.Tick,
+            Sub()
+                For Each Box As Form In New ArrayList(Application.OpenForms)
+                    If Not Box.Modal Then Continue For
+                    Dim Message As FieldInfo = Box.GetType().GetField("msgbox_text", Flags)
+                    If Message IsNot Nothing Then Seen.Add(CStr(Message.GetValue(Box)))
+                    For Each C As Control In Box.Controls
+                        If FileName IsNot Nothing AndAlso TypeOf C Is ComboBox AndAlso CType(C, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then C.Text = FileName
+                    Next
+                    For Each C As Control In Box.Controls
+                        If TypeOf C Is Button AndAlso C.Text.Replace("&", "") = Button Then CType(C, Button).PerformClick()
+                    Next
+                Next
+            End Sub
+        T.Start()
+        Try
+            Action()
+        Finally
+            T.Stop()
+        End Try
+        Return Seen
     End Function
 
     Public Shared Sub Pump()
@@ -95,3 +137,23 @@ Friend Class Viewer
         End Try
     End Sub
 End Class
+
+Friend Module Frames
+    ''' <summary>A charger frame of 116 hex characters as ConvertData reads it: each field is a
+    ''' (1-based position, width, value) triple; unnamed fields are 0, except a firmware version of
+    ''' 300 and a supply of 11.8 V on both inputs, so the frame validates.</summary>
+    Public Function Frame(ByVal ParamArray Fields() As Integer) As String
+        Dim Text As New System.Text.StringBuilder(New String("0"c, 116))
+        For Each List() As Integer In {New Integer() {1, 4, 300, 57, 4, 500, 61, 4, 500}, Fields}
+            For K As Integer = 0 To List.Length - 3 Step 3
+                Text.Remove(List(K) - 1, List(K + 1)).Insert(List(K) - 1, List(K + 2).ToString("X" & List(K + 1)))
+            Next
+        Next
+        Return Text.ToString()
+    End Function
+
+    ' Field positions, from ConvertData.
+    Public Const B1 As Integer = 5, B2 As Integer = 9, B3 As Integer = 13, B4 As Integer = 17
+    Public Const AmpsADC As Integer = 37, Mode As Integer = 45, Cells As Integer = 47
+    Public Const ShuntTemp As Integer = 65, FlashAddr As Integer = 105, FlashData As Integer = 109
+End Module

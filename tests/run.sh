@@ -3,7 +3,7 @@
 # temporary folder so the settings the tests write never touch the user's.
 set -eu
 cd "$(dirname "$0")"
-dotnet build CHG4S.Tests.vbproj -nologo -v q
+dotnet build CHG4S.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 home=$(mktemp -d)
 trap 'rm -rf "$home"' EXIT
 cd bin/Debug/net48
