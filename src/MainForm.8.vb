@@ -206,9 +206,9 @@ Partial Public Class MainForm
                     Tmp = Tmp & Chr(13) & Chr(10) & "m_ComPort3.PortID = " & Format(m_ComPort3.PortID, "0")
                     MsgBox(Tmp)
                 End If
-            Case (CommNum.Text = "Auto")
+            Case (CommNum.Text = "Auto") And NoDataCNT > 3
                 ' ScanDelay is reset to 1 and then incremented at the end, so scanning runs on
-                ' every sixth call.
+                ' every sixth call while no frame has arrived for more than 3 seconds.
                 If ScanDelay > 6 Then
                     ScanDelay = 1
                     For loop1 = 1 To 4

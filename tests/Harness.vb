@@ -1,6 +1,7 @@
 ' Test helpers: the viewer as MainForm.Main builds it, reached by reflection where its members are
 ' private, with settings and the data file in a folder of the test's own.
 Imports System.Collections.Generic
+Imports System.Diagnostics
 Imports System.IO
 Imports System.Reflection
 Imports CHG4S
@@ -11,11 +12,27 @@ Friend Class Viewer
     Public ReadOnly Form As MainForm
     Public ReadOnly Folder As String
 
-    ''' <summary>Clears the viewer's settings, points the data file into a new folder, then
-    ''' creates and shows MainForm. Settings given as name, value pairs are saved first.</summary>
+    Private ReadOnly Pairs As New List(Of Process)
+
     Public Sub New(ParamArray Settings() As String)
+        Me.New(New Integer() {}, Settings)
+    End Sub
+
+    ''' <summary>Clears the viewer's settings, points the data file and the serial ports into a new
+    ''' folder, makes a socat pseudo-terminal pair for each of Ports, saves Settings (name, value
+    ''' pairs), then creates and shows MainForm as Main does. Its timers are stopped: Tick and
+    ''' Read run them.</summary>
+    Public Sub New(ByVal Ports() As Integer, ParamArray Settings() As String)
         Folder = Path.Combine(Path.GetTempPath(), "chg4s-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
+        Environment.SetEnvironmentVariable("CHG4S_COMPORTS", Path.Combine(Folder, "COM{0}"))
+        For Each N As Integer In Ports
+            Pairs.Add(Process.Start("socat", String.Format("pty,raw,echo=0,link={0}/COM{1} pty,raw,echo=0,link={0}/dev{1}", Folder, N)))
+            For K As Integer = 1 To 50
+                If File.Exists(Path.Combine(Folder, "COM" & N)) AndAlso File.Exists(Path.Combine(Folder, "dev" & N)) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+        Next
         Try
             DeleteSetting("CHG4S Viewer")
         Catch ex As Exception
@@ -26,7 +43,25 @@ Friend Class Viewer
         Next
         Form = New MainForm
         Form.Show()
+        Item("Timer1.Enabled") = False
+        Item("ComTimer.Enabled") = False
         Pump()
+    End Sub
+
+    ''' <summary>The device end of port N's pair, where the test writes what the device sends and
+    ''' reads what the viewer sends back.</summary>
+    Public Function Device(ByVal N As Integer) As FileStream
+        Return New FileStream(Path.Combine(Folder, "dev" & N), FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+    End Function
+
+    ''' <summary>Runs ComTimer_Tick, as its timer would, until Done or two seconds pass.</summary>
+    Public Sub Read(ByVal Done As Func(Of Boolean))
+        Dim Limit As Date = Now.AddSeconds(2)
+        Do
+            [Call]("ComTimer_Tick", Form, EventArgs.Empty)
+            If Done() Then Return
+            Threading.Thread.Sleep(20)
+        Loop While Now < Limit
     End Sub
 
     Public ReadOnly Property DataFile As String
@@ -131,6 +166,9 @@ Friend Class Viewer
     Public Sub Dispose() Implements IDisposable.Dispose
         Form.Close()
         Pump()
+        For Each Pair As Process In Pairs
+            Pair.Kill()
+        Next
         Try
             Directory.Delete(Folder, True)
         Catch ex As Exception
@@ -153,7 +191,25 @@ Friend Module Frames
     End Function
 
     ' Field positions, from ConvertData.
-    Public Const B1 As Integer = 5, B2 As Integer = 9, B3 As Integer = 13, B4 As Integer = 17
-    Public Const AmpsADC As Integer = 37, Mode As Integer = 45, Cells As Integer = 47
-    Public Const ShuntTemp As Integer = 65, FlashAddr As Integer = 105, FlashData As Integer = 109
+    Public Const Version As Integer = 1, B1 As Integer = 5, B2 As Integer = 9, B3 As Integer = 13, B4 As Integer = 17
+    Public Const LCells As Integer = 21, Debug As Integer = 23, Batt As Integer = 25, BP1 As Integer = 31
+    Public Const AmpsADC As Integer = 37, PWM As Integer = 41, Mode As Integer = 45, Cells As Integer = 47
+    Public Const ErrorCode As Integer = 51, CSET As Integer = 53, LVin As Integer = 57, HVin As Integer = 61
+    Public Const ShuntTemp As Integer = 65, ChargeSec As Integer = 69, AH32L As Integer = 81, CellAvg As Integer = 89
+    Public Const Fuel As Integer = 93, StartFuel As Integer = 97, AvgAmps As Integer = 101
+    Public Const FlashAddr As Integer = 105, FlashData As Integer = 109, Flags1 As Integer = 113, Flags2 As Integer = 115
+
+    ' Display bytes of the digits 0 to 9 as MeterDigit decodes them; adding 8 sets the point.
+    Public ReadOnly Digit() As Integer = {&HD7, &H50, &HB5, &HF1, &H72, &HE3, &HE7, &H51, &HF7, &HF3}
+
+    ''' <summary>A meter or thermometer packet: the bytes, then 57 plus their sum, modulo 256.</summary>
+    Public Function Packet(ByVal ParamArray Bytes() As Integer) As Byte()
+        Dim Sum As Integer = 57
+        For Each B As Integer In Bytes
+            Sum += B
+        Next
+        Dim Result As New List(Of Byte)(Array.ConvertAll(Bytes, Function(B) CByte(B)))
+        Result.Add(CByte(Sum Mod 256))
+        Return Result.ToArray()
+    End Function
 End Module

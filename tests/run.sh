@@ -7,5 +7,5 @@ dotnet build CHG4S.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 home=$(mktemp -d)
 trap 'rm -rf "$home"' EXIT
 cd bin/Debug/net48
-HOME=$home MONO_IOMAP=all xvfb-run -a -s "-screen 0 1024x768x24" \
+HOME=$home xvfb-run -a -s "-screen 0 1024x768x24" \
   mono xunit.console.exe CHG4S.Tests.dll -noappdomain -parallel none "$@"

@@ -24,6 +24,9 @@ Public Class ComPort
     Private InStream As FileStream
     Private OutStream As FileStream
     Private ReadOnly Buffer As New Queue(Of Byte)
+    ' Devices held open by any port, for a COM port can be opened only once at a time.
+    Private Shared ReadOnly Held As New HashSet(Of String)
+    Private Device As String
 
     Public ReadOnly Property IsOpened As Boolean
         Get
@@ -40,6 +43,13 @@ Public Class ComPort
     Public Sub Open()
         Close()
         Dim Name As String = DeviceName()
+        SyncLock Held
+            If Not Held.Add(Name) Then
+                LastError = 5
+                Return
+            End If
+        End SyncLock
+        Device = Name
         Try
             Port = New SerialPort(Name, BaudRate, CType(Parity, IO.Ports.Parity), DataBits, CType(StopBits, IO.Ports.StopBits))
             Port.Encoding = Encoding.GetEncoding(28591)
@@ -86,6 +96,10 @@ Public Class ComPort
         Port = Nothing
         InStream = Nothing
         OutStream = Nothing
+        SyncLock Held
+            If Device IsNot Nothing Then Held.Remove(Device)
+        End SyncLock
+        Device = Nothing
         SyncLock Buffer
             Buffer.Clear()
         End SyncLock
