@@ -113,7 +113,7 @@ NextCycleEND:
                     LastSetAmps = 0
                     SetSec = 0
             End Select
-            If LC = 11 Then
+            If LC = 10 Then
                 ErrorOUT.Text = "ERROR: Too many blank lines"
             End If
         Next LC

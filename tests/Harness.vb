@@ -199,6 +199,10 @@ Friend Module Frames
     Public Const Fuel As Integer = 93, StartFuel As Integer = 97, AvgAmps As Integer = 101
     Public Const FlashAddr As Integer = 105, FlashData As Integer = 109, Flags1 As Integer = 113, Flags2 As Integer = 115
 
+    ' Three cells fast charging.
+    Public ReadOnly Charging As String = Frame(Mode, 2, 6, Cells, 2, 3, B1, 4, 850, B2, 4, 852, B3, 4, 848,
+        CSET, 4, 328, AvgAmps, 4, 320, AH32L, 4, 36000, Fuel, 4, 725)
+
     ' Display bytes of the digits 0 to 9 as MeterDigit decodes them; adding 8 sets the point.
     Public ReadOnly Digit() As Integer = {&HD7, &H50, &HB5, &HF1, &H72, &HE3, &HE7, &H51, &HF7, &HF3}
 

@@ -4,9 +4,6 @@ Imports System.Text
 ' The live jobs, with the charger, meter and thermometer played on socat pseudo terminals or, where
 ' only the parsing is at stake, with frames handed on as ComTimer_Tick hands them.
 Public Class LiveTests
-    Private Shared ReadOnly Charging As String = Frame(Mode, 2, 6, Cells, 2, 3, B1, 4, 850, B2, 4, 852, B3, 4, 848,
-        CSET, 4, 328, AvgAmps, 4, 320, AH32L, 4, 36000, Fuel, 4, 725)
-
     Private Shared Sub Send(ByVal Dev As Stream, ByVal Text As String)
         Dim Data() As Byte = Encoding.ASCII.GetBytes(Text)
         Dev.Write(Data, 0, Data.Length)
