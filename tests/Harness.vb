@@ -194,7 +194,7 @@ Friend Module Frames
     Public Const Version As Integer = 1, B1 As Integer = 5, B2 As Integer = 9, B3 As Integer = 13, B4 As Integer = 17
     Public Const LCells As Integer = 21, Debug As Integer = 23, Batt As Integer = 25, BP1 As Integer = 31
     Public Const AmpsADC As Integer = 37, PWM As Integer = 41, Mode As Integer = 45, Cells As Integer = 47
-    Public Const ErrorCode As Integer = 51, CSET As Integer = 53, LVin As Integer = 57, HVin As Integer = 61
+    Public Const ErrorCode As Integer = 51, CSET As Integer = 53, HVin As Integer = 61
     Public Const ShuntTemp As Integer = 65, ChargeSec As Integer = 69, AH32L As Integer = 81, CellAvg As Integer = 89
     Public Const Fuel As Integer = 93, StartFuel As Integer = 97, AvgAmps As Integer = 101
     Public Const FlashAddr As Integer = 105, FlashData As Integer = 109, Flags1 As Integer = 113, Flags2 As Integer = 115
