@@ -399,7 +399,7 @@ Partial Public Class MainForm
         Else
             MeterCorrection.BackColor = SystemColors.Window
         End If
-        If AboutWin.Visible = True Then UpdateAbout()
+        If AboutWin.Visible = True And AboutWin.Text = "About" Then UpdateAbout()
     End Sub
     Private Sub OutputLine()
         Dim Tmp As String
