@@ -272,9 +272,10 @@ Partial Public Class MainForm
 	End Sub
 
 	Private Sub MainForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
-		' A height under 50 is treated as minimised. Each child window's visibility is remembered,
-		' and only windows that were visible are shown again when the form grows.
-		If Me.Height < 50 Then
+		' A height under 50, or the Minimized state (Mono keeps the height), is treated as minimised.
+		' Each child window's visibility is remembered, and only windows that were visible are shown
+		' again when the form is restored.
+		If Me.Height < 50 Or Me.WindowState = FormWindowState.Minimized Then
 			ShowGraphsWin = GraphsWin.Visible
 			GraphsWin.Hide()
 		Else
@@ -282,7 +283,7 @@ Partial Public Class MainForm
 				GraphsWin.Show()
 			End If
 		End If
-		If Me.Height < 50 Then
+		If Me.Height < 50 Or Me.WindowState = FormWindowState.Minimized Then
 			ShowAboutWin = AboutWin.Visible
 			AboutWin.Hide()
 		Else
@@ -290,7 +291,7 @@ Partial Public Class MainForm
 				AboutWin.Show()
 			End If
 		End If
-		If Me.Height < 50 Then
+		If Me.Height < 50 Or Me.WindowState = FormWindowState.Minimized Then
 			ShowCalibrateAmpsWin = CalibrateAmpsWin.Visible
 			CalibrateAmpsWin.Hide()
 		Else
@@ -298,7 +299,7 @@ Partial Public Class MainForm
 				CalibrateAmpsWin.Show()
 			End If
 		End If
-		If Me.Height < 50 Then
+		If Me.Height < 50 Or Me.WindowState = FormWindowState.Minimized Then
 			ShowCalibrationWin = CalibrationWin.Visible
 			CalibrationWin.Hide()
 		Else
@@ -306,7 +307,7 @@ Partial Public Class MainForm
 				CalibrationWin.Show()
 			End If
 		End If
-		If Me.Height < 50 Then
+		If Me.Height < 50 Or Me.WindowState = FormWindowState.Minimized Then
 			ShowScriptWin = ScriptWin.Visible
 			ScriptWin.Hide()
 		Else

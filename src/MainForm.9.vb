@@ -574,8 +574,8 @@ Partial Public Class MainForm
                       MODESTR = "CHARGE COMPLETE"
     End Function
     ''' <summary>
-    ''' Returns the text after the last backslash, e.g. "C:\logs\cell.txt" gives "cell.txt". Without
-    ''' a backslash, or for an empty name, it returns "".
+    ''' Returns the text after the last backslash or slash, e.g. "C:\logs\cell.txt" gives "cell.txt"
+    ''' (Mono's file dialogs give "/" paths). Without either, or for an empty name, it returns "".
     ''' </summary>
     Public Function ShortFileNamewEXT(ByVal LongName As String) As String 'return the short file name and ext.
         Dim i, j, Start As Int16
@@ -584,7 +584,7 @@ Partial Public Class MainForm
         j = Len(LongName)
         If j > 0 Then
             For i = j To 1 Step -1
-                If Mid(LongName, i, 1) = "\" And Start = 0 Then Start = i
+                If (Mid(LongName, i, 1) = "\" Or Mid(LongName, i, 1) = "/") And Start = 0 Then Start = i
             Next
             If Start > 0 Then ShortFileNamewEXT = Mid(LongName, Start + 1, j - Start)
         End If

@@ -133,7 +133,7 @@ Partial Class Script
         Me.ClearBut.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.ClearBut.Location = New System.Drawing.Point(253, 132)
         Me.ClearBut.Name = "ClearBut"
-        Me.ClearBut.Size = New System.Drawing.Size(64, 20)
+        Me.ClearBut.Size = New System.Drawing.Size(64, 21)
         Me.ClearBut.TabIndex = 107
         Me.ClearBut.Text = "Clear Error"
         '
@@ -143,7 +143,7 @@ Partial Class Script
         Me.ResetTest.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.ResetTest.Location = New System.Drawing.Point(253, 178)
         Me.ResetTest.Name = "ResetTest"
-        Me.ResetTest.Size = New System.Drawing.Size(64, 20)
+        Me.ResetTest.Size = New System.Drawing.Size(64, 21)
         Me.ResetTest.TabIndex = 110
         Me.ResetTest.Text = "Reset Test"
         '
@@ -163,7 +163,7 @@ Partial Class Script
         Me.TestBut.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.TestBut.Location = New System.Drawing.Point(168, 178)
         Me.TestBut.Name = "TestBut"
-        Me.TestBut.Size = New System.Drawing.Size(35, 20)
+        Me.TestBut.Size = New System.Drawing.Size(35, 21)
         Me.TestBut.TabIndex = 112
         Me.TestBut.Text = "Test"
         '

@@ -142,20 +142,22 @@ SecLoopEnd:
         Dim Command As String
         Dim CHGCollumn As Short
         Dim ErrorCode As Short
+        ' Mono's TextBox ends a typed line with LF alone: read a copy whose lines all end in CR LF.
+        Dim STText As String = Replace(Replace(ST.Text, vbCrLf, vbLf), vbLf, vbCrLf)
 
         NextLine = 1
         NextLineLong = 1 'next long form line
         ErrorCode = 0
         If LineNum > 1 Then
-            For LC = 1 To Len(ST.Text)
-                [char] = Mid$(ST.Text, LC, 1)
+            For LC = 1 To Len(STText)
+                [char] = Mid$(STText, LC, 1)
                 If [char] = Chr(13) Then NextLine = NextLine + 1
                 If NextLine = LineNum Then
                     ' Plus 2 skips the CR LF pair, so line N starts after the (N-1)th CR.
                     NextLineLong = LC + 2
-                    LC = Len(ST.Text) + 1
+                    LC = Len(STText) + 1
                 End If
-                If LC = Len(ST.Text) Then
+                If LC = Len(STText) Then
                     ErrorCode = 1
                 End If
             Next LC
@@ -166,16 +168,16 @@ SecLoopEnd:
         If ErrorCode = 0 Then
             Command = ""
             CHGCollumn = 0
-            For LC = NextLineLong To Len(ST.Text)
-                [char] = Mid$(ST.Text, LC, 1)
+            For LC = NextLineLong To Len(STText)
+                [char] = Mid$(STText, LC, 1)
                 If [char] = ";" Then CHGCollumn = LC - NextLineLong + 1
-                If [char] <> Chr(13) And LC <> Len(ST.Text) Then
+                If [char] <> Chr(13) And LC <> Len(STText) Then
                 Else
                     ' Step back to leave out the CR; the last line has none and keeps its final
                     ' character.
                     If [char] = Chr(13) Then LC = LC - 1
-                    Command = UCase(Mid$(ST.Text, NextLineLong, LC - NextLineLong + 1))
-                    LC = Len(ST.Text) + 1
+                    Command = UCase(Mid$(STText, NextLineLong, LC - NextLineLong + 1))
+                    LC = Len(STText) + 1
                 End If
             Next LC
 

@@ -14,6 +14,8 @@ Public Class FileTests
             Assert.False(File.Exists(Other))
             Assert.Equal("log", File.ReadAllText(Renamed))
             Assert.Equal(Renamed, GetSetting("CHG4S Viewer", "config", "Data File"))
+            V.Tick()
+            Assert.Equal("renamed.TXT", V.Form.Text)
             Viewer.Answer("No", Sub() V.Click("FileDelete"))
             Assert.True(File.Exists(Renamed))
             Viewer.Answer("Yes", Sub() V.Click("FileDelete"))

@@ -27,6 +27,17 @@ Public Class ScriptTests
     End Sub
 
     <Fact>
+    Public Sub ScriptTypedWithLineFeedsSteps()
+        Using V As New Viewer()
+            V.Click("ViewScript")
+            ' Mono's TextBox ends a typed line with LF alone.
+            V("ScriptWin.ST.Text") = String.Join(vbLf, {"2.5;3", "1;2", "ENDTEST"})
+            Assert.Equal({2.5F, 2.5F, 2.5F, 2.5F, 1.0F, 1.0F, 1.0F}, {Second(V, 9), Second(V, 9), Second(V, 9), Second(V, 9), Second(V, 9), Second(V, 9), Second(V, 9)})
+            Assert.Equal({"Discharge Script Completed."}, Viewer.Answer("OK", Sub() Second(V, 9)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ScriptErrorsShowUntilCleared()
         Using V As New Viewer()
             V.Click("ViewScript")
