@@ -11,10 +11,12 @@ Partial Public Class About
     End Sub
 
     ''' <summary>
-    ''' Handles MyBase.Closing binds this despite its name; the close is not cancelled.
+    ''' Handles MyBase.Closing binds this despite its name; the close is cancelled, so the form is
+    ''' only hidden and can be shown again.
     ''' </summary>
     Private Sub SensorTest_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
+        e.Cancel = True
     End Sub
 
     Private Sub SensorOutputTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -3,7 +3,10 @@ Partial Public Class CalibrateAmps
 
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 
     'Required by the Windows Form Designer

@@ -12,6 +12,7 @@ Partial Public Class CalibrateAmps
 
     Private Sub SensorTest_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
+        e.Cancel = True
     End Sub
 
     Private Sub SensorOutputTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -29,8 +30,9 @@ Partial Public Class CalibrateAmps
         ' Clamping after the step keeps the factor within 0.8 to 1.2; e.g. 1.20 + 0.01 stays 1.20.
         If I > 1.2 Then I = 1.2
         If I < 0.8 Then I = 0.8
-        ' Two decimals drop Single drift, so 1.0099999 is stored as 1.01.
-        SaveSetting("CHG4S Viewer", "config", "Current Calibration", Format(I, "0.00"))
+        ' Two decimals drop Single drift, so 1.0099999 is stored as 1.01. The period
+        ' is kept under any locale, as Val reads only a period.
+        SaveSetting("CHG4S Viewer", "config", "Current Calibration", I.ToString("0.00", Globalization.CultureInfo.InvariantCulture))
     End Sub
 
     Private Sub CalDOWN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalDOWN.Click
@@ -40,7 +42,7 @@ Partial Public Class CalibrateAmps
         ' Same clamp: 0.80 - 0.01 stays 0.80.
         If I > 1.2 Then I = 1.2
         If I < 0.8 Then I = 0.8
-        SaveSetting("CHG4S Viewer", "config", "Current Calibration", Format(I, "0.00"))
+        SaveSetting("CHG4S Viewer", "config", "Current Calibration", I.ToString("0.00", Globalization.CultureInfo.InvariantCulture))
     End Sub
 
 

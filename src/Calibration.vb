@@ -11,10 +11,11 @@ Partial Public Class Calibration
     End Sub
 
     ''' <summary>
-    ''' Hides the form but leaves e.Cancel unset, so the close still goes ahead.
+    ''' Hides the form and cancels the close, so it can be shown again.
     ''' </summary>
     Private Sub SensorTest_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
+        e.Cancel = True
     End Sub
 
     Private Sub SensorOutputTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -160,11 +160,17 @@ Partial Public Class Graphs
                 ' used as an index.
                 Sec = Sec + (1000 / (Me.Width - 60))
                 Dim Y2 As Integer = 17 + ((4.5 - ChgVolts(Cell, Sec)) * (Me.Height - 110)) / 2.2
-                gr.DrawLine(CellPen(Cell), X - 1, Y1, X, Y2)
+                Using CellLine As Pen = CellPen(Cell)
+                    gr.DrawLine(CellLine, X - 1, Y1, X, Y2)
+                End Using
                 Y1 = Y2
             Next
 
         Next
+        gr.Dispose()
+        ft.Dispose()
+        penLightGray.Dispose()
+        penGray.Dispose()
         Busy = False   ' done interrupting the display
     End Sub
     Public Sub ShowDschVoltsGraph()
@@ -255,11 +261,17 @@ Partial Public Class Graphs
             For X As Short = 31 To Me.Width - 30
                 Sec = Sec + (1000 / (Me.Width - 60))
                 Dim Y2 As Short = 17 + ((4.5 - DschVolts(Cell, Sec)) * (Me.Height - 110)) / 2.2
-                gr.DrawLine(CellPen(Cell), X - 1, Y1, X, Y2)
+                Using CellLine As Pen = CellPen(Cell)
+                    gr.DrawLine(CellLine, X - 1, Y1, X, Y2)
+                End Using
                 Y1 = Y2
             Next
 
         Next
+        gr.Dispose()
+        ft.Dispose()
+        penLightGray.Dispose()
+        penGray.Dispose()
         Busy = False   ' done interrupting the display
     End Sub
     ''' <summary>
@@ -284,7 +296,7 @@ Partial Public Class Graphs
     End Function
     ''' <summary>
     ''' A new 2 px pen is created on each call, and the graphs call this for every pixel segment of
-    ''' every curve. Returns Nothing for a cell outside 1 to 6.
+    ''' every curve. Each caller disposes it. Returns Nothing for a cell outside 1 to 6.
     ''' </summary>
     Private Function CellPen(ByVal Cell As Short) As Pen
         Select Case True
@@ -305,6 +317,7 @@ Partial Public Class Graphs
     End Function
     Private Sub SensorTest_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
+        e.Cancel = True
     End Sub
     Public Sub UpdateList()
     End Sub
@@ -516,7 +529,9 @@ Partial Public Class Graphs
                 For X As Integer = 31 To W - 30
                     Sec = Sec + (1000 / (W - 60))
                     Y2 = 67 + ((4.5 - ChgVolts(Cell, Sec)) * (H - 110)) / 2.2
-                    e.Graphics.DrawLine(CellPen(Cell), X - 1, Y1, X, Y2)
+                    Using CellLine As Pen = CellPen(Cell)
+                        e.Graphics.DrawLine(CellLine, X - 1, Y1, X, Y2)
+                    End Using
                     Y1 = Y2
 
                 Next
@@ -612,7 +627,9 @@ Partial Public Class Graphs
                 For X As Integer = 31 To W - 30
                     Sec = Sec + (1000 / (W - 60))
                     Y2 = 67 + ((4.5 - DschVolts(Cell, Sec)) * (H - 110)) / 2.2
-                    e.Graphics.DrawLine(CellPen(Cell), X - 1, Y1, X, Y2)
+                    Using CellLine As Pen = CellPen(Cell)
+                        e.Graphics.DrawLine(CellLine, X - 1, Y1, X, Y2)
+                    End Using
                     Y1 = Y2
 
                 Next

@@ -37,7 +37,7 @@ Partial Public Class MainForm
 
 
 
-        VoltsIN = CSng((HVinADC * HADC) / 1023)
+        VoltsIN = CSng((CInt(valhex4(Mid(Data, 61, 4))) * HADC) / 1023)
         VoltsBatt = CSng((BattADC * HADC) / 1023)
         ' Full scale 1023 maps to 4.561 V. For example, 900 gives 4.013 V.
         B1Volts = CSng((B1ADC * BADCMult) / 1023)

@@ -553,13 +553,19 @@ Partial Public Class MainForm
             SW = New StreamWriter(FS)
         Catch ex As Exception
             Try
-                ' Create truncates an existing file. The saved setting is rewritten only when one
-                ' of these fallbacks was used.
+                ' Create truncates an existing file, so the header is written again. The saved
+                ' setting is rewritten only when one of these fallbacks was used.
+                FileExists = False
                 FS = New FileStream(DFile, FileMode.Create, FileAccess.Write, FileShare.Write)
                 SW = New StreamWriter(FS)
             Catch ex2 As Exception
                 DFile = "C:\Charger Data.TXT"
-                FS = New FileStream(DFile, FileMode.Create, FileAccess.Write, FileShare.Write)
+                Try
+                    FS = New FileStream(DFile, FileMode.Create, FileAccess.Write, FileShare.Write)
+                Catch ex3 As Exception
+                    ' Nothing can be written: the file stays closed and the line is not logged.
+                    Exit Sub
+                End Try
                 SW = New StreamWriter(FS)
                 MsgBox("Data will be stored to 'C:\Charger Data.TXT'", MsgBoxStyle.Information, "Charger 4S")
             End Try

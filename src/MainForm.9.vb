@@ -257,7 +257,7 @@ Partial Public Class MainForm
                                     GraphsWin.ChgVolts(4, i) = NewVolts(4) + (OldVolts(4) - NewVolts(4)) * Ratio
                                     GraphsWin.ChgVolts(5, i) = NewVolts(5) + (OldVolts(5) - NewVolts(5)) * Ratio
                                     GraphsWin.ChgVolts(6, i) = NewVolts(6) + (OldVolts(6) - NewVolts(6)) * Ratio
-                                    GraphsWin.ChgAmps(i) = OldAmp + ((OldAmp - prevpoint) * (i - LastCellNumber) / (z - LastCellNumber))
+                                    GraphsWin.ChgAmps(i) = prevpoint + ((OldAmp - prevpoint) * (i - LastCellNumber) / (z - LastCellNumber))
                                 End If
                             Next
                             LastCellNumber = z
@@ -502,7 +502,7 @@ Partial Public Class MainForm
                                     GraphsWin.DschVolts(4, i) = NewVolts(4) + (OldVolts(4) - NewVolts(4)) * Ratio
                                     GraphsWin.DschVolts(5, i) = NewVolts(5) + (OldVolts(5) - NewVolts(5)) * Ratio
                                     GraphsWin.DschVolts(6, i) = NewVolts(6) + (OldVolts(6) - NewVolts(6)) * Ratio
-                                    GraphsWin.DschCurrent(i) = OldAmp + ((OldAmp - prevpoint) * (i - LastCellNumber) / (z - LastCellNumber))
+                                    GraphsWin.DschCurrent(i) = prevpoint + ((OldAmp - prevpoint) * (i - LastCellNumber) / (z - LastCellNumber))
                                 End If
                             Next
                             LastCellNumber = z

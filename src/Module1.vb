@@ -288,7 +288,7 @@ Module Module1
 
         ' Text of 5 characters or fewer is treated as holding no fields at all.
         If Len(InStr) > 5 Then
-            For I = 1 To Len(InStr) - 1
+            For I = 1 To Len(InStr)
                 ' S2 counts the semicolons seen so far. The one whose count equals pos opens the
                 ' field, and the next one after it closes the field.
                 If Mid(InStr, I, 1) = ";" Then
@@ -298,7 +298,7 @@ Module Module1
                     ElseIf S1 > 0 Then
                         ' Assigning the loop bound makes Next end the loop once the closing
                         ' semicolon is found.
-                        I3 = I - 1 : I = Len(InStr) - 1
+                        I3 = I - 1 : I = Len(InStr)
                     End If
                 End If
 
@@ -328,13 +328,13 @@ Module Module1
         If pos = 0 Then S1 = 1
 
         If Len(InStr) > 5 Then
-            For I = 1 To Len(InStr) - 1
+            For I = 1 To Len(InStr)
                 If Mid(InStr, I, 1) = ";" Then
                     S2 = S2 + 1
                     If S2 = pos Then
                         If S1 = 0 Then S1 = I + 1
                     ElseIf S1 > 0 Then
-                        I3 = I - 1 : I = Len(InStr) - 1
+                        I3 = I - 1 : I = Len(InStr)
                     End If
                 End If
             Next
@@ -360,13 +360,13 @@ Module Module1
         If pos = 0 Then S1 = 1
 
         If Len(InStr) > 5 Then
-            For I = 1 To Len(InStr) - 1
+            For I = 1 To Len(InStr)
                 If Mid(InStr, I, 1) = ";" Then
                     S2 = S2 + 1
                     If S2 = pos Then
                         If S1 = 0 Then S1 = I + 1
                     ElseIf S1 > 0 Then
-                        I3 = I - 1 : I = Len(InStr) - 1
+                        I3 = I - 1 : I = Len(InStr)
                     End If
                 End If
             Next
@@ -1186,21 +1186,21 @@ Module Module1
             Case "7"
                 valhex8 = 1879048192
             Case "8"
-                valhex8 = 1879048192
+                valhex8 = 2147483648
             Case "9"
-                valhex8 = 1879048192
+                valhex8 = 2415919104
             Case "A"
-                valhex8 = 1879048192
+                valhex8 = 2684354560
             Case "B"
-                valhex8 = 1879048192
+                valhex8 = 2952790016
             Case "C"
-                valhex8 = 1879048192
+                valhex8 = 3221225472
             Case "D"
-                valhex8 = 1879048192
+                valhex8 = 3489660928
             Case "E"
-                valhex8 = 1879048192
+                valhex8 = 3758096384
             Case "F"
-                valhex8 = 1879048192
+                valhex8 = 4026531840
 
 
         End Select

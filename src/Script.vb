@@ -1,6 +1,6 @@
 Public Class Script
     Public LineNum As Short
-    Public SecCNT As Short
+    Public SecCNT As Integer
     Public SetSec As Integer
     Public SetAmps As Single
     Public LastSetAmps As Single
@@ -134,7 +134,7 @@ SecLoopEnd:
     ''' 4 for ENDTEST and 99 for an error shown in ErrorOUT. Amps and Sec change only on
     ''' amps;seconds lines, even if a range check then fails.
     ''' </summary>
-    Public Function ReadLine(ByRef Amps As Single, ByRef Sec As Short) As Short
+    Public Function ReadLine(ByRef Amps As Single, ByRef Sec As Integer) As Short
         Dim LC As Short
         Dim [char] As Char
         Dim NextLine As Short
@@ -232,6 +232,11 @@ End If
         ReadLine = ErrorCode
 
     End Function
+
+    Private Sub Script_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Me.Hide()
+        e.Cancel = True
+    End Sub
 
     Private Sub ClearBut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClearBut.Click
         ErrorOUT.Text = ""

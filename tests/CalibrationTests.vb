@@ -27,6 +27,16 @@ Public Class CalibrationTests
             SaveSetting("CHG4S Viewer", "config", "Current Calibration", "0.80")
             V.Click("CalibrateAmpsWin.CalDOWN")
             Assert.Equal("0.80", GetSetting("CHG4S Viewer", "config", "Current Calibration"))
+            ' Under a locale with a decimal comma the factor is still stored, and read, with a period.
+            Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                V.Click("CalibrateAmpsWin.CalUP")
+                V.Click("CalibrateAmpsWin.CalUP")
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = Culture
+            End Try
+            Assert.Equal("0.82", GetSetting("CHG4S Viewer", "config", "Current Calibration"))
         End Using
     End Sub
 End Class

@@ -177,6 +177,11 @@ Friend Class Viewer
 End Class
 
 Friend Module Frames
+    ''' <summary>Calls a function of the viewer's Module1, which its forms share.</summary>
+    Public Function Module1(ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Return GetType(MainForm).Assembly.GetType("CHG4S.Module1").GetMethod(Name).Invoke(Nothing, Args)
+    End Function
+
     ''' <summary>A charger frame of 116 hex characters as ConvertData reads it: each field is a
     ''' (1-based position, width, value) triple; unnamed fields are 0, except a firmware version of
     ''' 300 and a supply of 11.8 V on both inputs, so the frame validates.</summary>

@@ -26,14 +26,14 @@ Public Class LiveTests
             Assert.Equal("A123 Chemistry 3.6V", V.Text("ChemOUT"))
             Assert.Equal("72 %", V.Text("FuelOUT"))
             Assert.Equal(725, CType(V("FuelBar"), ProgressBar).Value)
+            ' Eight hex digits, the first of them 8 to F.
+            Assert.Equal(&H8000012CL, Module1("valhex8", "8000012C"))
         End Using
     End Sub
 
     <Fact>
     Public Sub FrameRulesSetErrorsWarningsAndTimer()
         Using V As New Viewer()
-            ' The supply that the high-temperature warning needs is the one of the frame before.
-            V.Receive(Frame(Mode, 2, 99, ErrorCode, 2, 9, Flags1, 2, &H10, Flags2, 2, &H80))
             V.Receive(Frame(Mode, 2, 99, ErrorCode, 2, 9, Flags1, 2, &H10, Flags2, 2, &H80))
             Assert.Equal("ERROR: Overcurrent", V.Text("Status"))
             Assert.Equal("99 Er(9)", V.Text("ModeOUT"))
@@ -95,6 +95,18 @@ Public Class LiveTests
             Assert.StartsWith("TimeString; DateString; Charge#; VoltsIN", Lines(0))
             Assert.Equal(" Fast Charging", Lines(2).Split(";"c)(15))
             Assert.Equal(" 3.790", Lines(2).Split(";"c)(5))
+            ' With neither the data file nor the fallback writable, the line is dropped.
+            Dim Here As String = Environment.CurrentDirectory
+            Environment.CurrentDirectory = V.Folder
+            Directory.CreateDirectory("C:\Charger Data.TXT")
+            V("DFile") = Path.Combine(V.Folder, "none", "data.TXT")
+            Try
+                V.Receive(Charging)
+                V.Tick(10)
+            Finally
+                Environment.CurrentDirectory = Here
+            End Try
+            Assert.Equal("C:\Charger Data.TXT", V("DFile"))
         End Using
     End Sub
 

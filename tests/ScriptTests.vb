@@ -23,6 +23,18 @@ Public Class ScriptTests
             Viewer.Answer("Yes", Sub() V.Click("ScriptWin.ResetTest"))
             Assert.False(V("ScriptWin.EndofTest"))
             Assert.Equal(1.5, Second(V, 9))
+            ' Seconds above 32767 are allowed, up to 999999.
+            V("ScriptWin.ST.Text") = "2;40000"
+            Viewer.Answer("Yes", Sub() V.Click("ScriptWin.ResetTest"))
+            Assert.Equal(2, Second(V, 9))
+            V("ScriptWin.SecCNT") = 32767
+            Assert.Equal(2, Second(V, 9))
+            Assert.Equal(40000, V("ScriptWin.SetSec"))
+            ' Closed, the window hides and shows again.
+            V.Click("ViewScript")
+            Assert.False(CType(V("ScriptWin"), Form).Visible)
+            V.Click("ViewScript")
+            Assert.True(CType(V("ScriptWin"), Form).Visible)
         End Using
     End Sub
 
@@ -43,7 +55,8 @@ Public Class ScriptTests
             V.Click("ViewScript")
             For Each Line As String() In {({"abc", "ERROR: Line 1 missing a ;"}), ({"-1;5", "ERROR: Line 1 negative amps"}),
                     ({"201;5", "ERROR: Line 1 amps > 200"}), ({"1;-5", "ERROR: Line 1 negative sec"}),
-                    ({"1;0", "ERROR: Line 1 zero sec"}), ({"ENDCYCLE", "ERROR:  Infinite ENDCYCLE"}),
+                    ({"1;0", "ERROR: Line 1 zero sec"}), ({"1;1000000", "ERROR: Line 1 sec > 99,9999"}),
+                    ({"ENDCYCLE", "ERROR:  Infinite ENDCYCLE"}),
                     ({Replace(Space(9), " ", vbCrLf), "ERROR: Too many blank lines"})}
                 V("ScriptWin.ST.Text") = Line(0) & vbCrLf & "1;5"
                 V("ScriptWin.LineNum") = 0
