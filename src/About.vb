@@ -11,15 +11,14 @@ Partial Public Class About
     End Sub
 
     ''' <summary>
-    ''' Handles MyBase.Closing binds this despite its name; the close is cancelled, so the form is
-    ''' only hidden and can be shown again.
+    ''' The close is cancelled, so the form is only hidden and can be shown again.
     ''' </summary>
-    Private Sub SensorTest_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub About_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
         e.Cancel = True
     End Sub
 
-    Private Sub SensorOutputTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub About_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Public Sub UpdateList()

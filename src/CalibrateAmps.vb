@@ -10,12 +10,12 @@ Partial Public Class CalibrateAmps
 
     End Sub
 
-    Private Sub SensorTest_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub CalibrateAmps_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
         e.Cancel = True
     End Sub
 
-    Private Sub SensorOutputTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CalibrateAmps_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Public Sub UpdateList()

@@ -315,7 +315,7 @@ Partial Public Class Graphs
         End Select
         Return CellPen
     End Function
-    Private Sub SensorTest_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Graphs_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Me.Hide()
         e.Cancel = True
     End Sub

@@ -676,7 +676,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub ViewTechnical_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewTechnical.Click
+    Private Sub ViewTechnical_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewTechnical.Click
         If Not TechPanel.Visible Then
             TechPanel.Visible = True
             TechPanel.BringToFront()

@@ -156,7 +156,7 @@ Partial Public Class MainForm
         End If
         SavingFile = False
     End Sub
-    Private Sub ViewGraphs_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewGraphs.Click
+    Private Sub ViewGraphs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewGraphs.Click
         If GraphsWin.Visible = False Then
             ' The data is loaded before the window is shown, so the first drawing uses the current
             ' file.

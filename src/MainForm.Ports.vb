@@ -5,7 +5,7 @@ Imports System.IO
 Partial Public Class MainForm
 	Inherits System.Windows.Forms.Form
 
-	Private Sub Form1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+	Private Sub MainForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
 
 		' StartupDone stays False until every setting, port and counter below is initialised.
@@ -236,7 +236,7 @@ Partial Public Class MainForm
 		End If
 	End Sub
 
-	Private Sub Form1_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
+	Private Sub MainForm_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
 		Dim MyError As Exception
 		Try
 			m_ComPort.Close()

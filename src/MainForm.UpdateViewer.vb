@@ -384,8 +384,8 @@ Partial Public Class MainForm
             ListString = ListString + vbCrLf
 			ListString = ListString + vbCrLf + "          LastCells = " + Format(EEPROM(64), "0")
 			ListString = ListString + vbCrLf + "               CSET = " + Format(EEPROM(65), "0")
-            ' Converts the stored setting to amps. For example, 1024 with MaxAMPSDEC = 500 gives
-            ' 1024 × 500 / 102400 = 5.00 A.
+            ' Converts the stored setting to amps. For example, 1024 with MaxAMPSDEC = 624 gives
+            ' 1024 × 624 / 102400 = 6.24 A.
             ListString = ListString + vbCrLf + "          Last CSET = " + Format(EEPROM(66), "0") + "   " + Format(((EEPROM(66) * MaxAMPSDEC) / 102400), "0.00") + "A"
 			ListString = ListString + vbCrLf + "      EEPROM Writes = " + Format(EEPROM(67), "0")
 
