@@ -16,28 +16,28 @@ Partial Public Class MainForm
         ' field is stored even when a later check fails the frame.
         Version = CShort(valhex4(Mid(Data, 1, 4)))
         'Introduced in v133
-        B1ADC = CInt(valhex4(Mid(Data, 5, 4)))
-        B2ADC = CInt(valhex4(Mid(Data, 9, 4)))
-        B3ADC = CInt(valhex4(Mid(Data, 13, 4)))
-        B4ADC = CInt(valhex4(Mid(Data, 17, 4)))
+        B1ADC = valhex4(Mid(Data, 5, 4))
+        B2ADC = valhex4(Mid(Data, 9, 4))
+        B3ADC = valhex4(Mid(Data, 13, 4))
+        B4ADC = valhex4(Mid(Data, 17, 4))
         B5ADC = 0
         B6ADC = 0
 
-        Debug1 = CInt(valhex2(Mid(Data, 23, 2)))             'Debugging flags (Switches)
+        Debug1 = valhex2(Mid(Data, 23, 2))             'Debugging flags (Switches)
         LCELLS = CShort(valhex2(Mid(Data, 21, 2)))
-        BattADC = CInt(valhex4(Mid(Data, 25, 4)))
+        BattADC = valhex4(Mid(Data, 25, 4))
         PotADC = 0
         'Introduced in Version 134
-        BP1PWM = CInt(valhex2(Mid(Data, 31, 2)))
-        BP2PWM = CInt(valhex2(Mid(Data, 29, 2)))
-        BP3PWM = CInt(valhex2(Mid(Data, 35, 2)))
-        BP4PWM = CInt(valhex2(Mid(Data, 33, 2)))
+        BP1PWM = valhex2(Mid(Data, 31, 2))
+        BP2PWM = valhex2(Mid(Data, 29, 2))
+        BP3PWM = valhex2(Mid(Data, 35, 2))
+        BP4PWM = valhex2(Mid(Data, 33, 2))
         BP5PWM = 0
         BP6PWM = 0
 
 
 
-        VoltsIN = CSng((CInt(valhex4(Mid(Data, 61, 4))) * HADC) / 1023)
+        VoltsIN = CSng((valhex4(Mid(Data, 61, 4)) * HADC) / 1023)
         VoltsBatt = CSng((BattADC * HADC) / 1023)
         ' Full scale 1023 maps to 4.561 V. For example, 900 gives 4.013 V.
         B1Volts = CSng((B1ADC * BADCMult) / 1023)
@@ -47,8 +47,8 @@ Partial Public Class MainForm
         B5Volts = CSng((B5ADC * BADCMult) / 1023)
         B6Volts = CSng((B6ADC * BADCMult) / 1023)
 
-        AmpsADC = CInt(valhex4(Mid(Data, 37, 4)))
-        PWM = CInt(valhex4(Mid(Data, 41, 4)))
+        AmpsADC = valhex4(Mid(Data, 37, 4))
+        PWM = valhex4(Mid(Data, 41, 4))
         ' PWM readings above 2048 fail the frame.
         If PWM < 0 Or PWM > 2048 Then
             ValData = False
@@ -111,15 +111,15 @@ Partial Public Class MainForm
             B6Volts = 0
         End If
         ErrorCode = CShort(valhex2(Mid(Data, 51, 2)))        'Error Code
-        CSET = CInt(valhex4(Mid(Data, 53, 4)))               'Set Amps
+        CSET = valhex4(Mid(Data, 53, 4))               'Set Amps
         If CSET < 0 Or CSET > 1023 Then  'CSET Check
             ValData = False
         End If
         ChargeCycles = 0            'Obsolete, but backwards compatible
-        LVinADC = CInt(valhex4(Mid(Data, 57, 4)))
+        LVinADC = valhex4(Mid(Data, 57, 4))
         ' Full scale 1023 maps to 24.15 V. For example, 500 gives 11.80 V.
         LVoltsIN = CSng((LVinADC * HADC) / 1023)
-        HVinADC = CInt(valhex4(Mid(Data, 61, 4)))
+        HVinADC = valhex4(Mid(Data, 61, 4))
         HVoltsIN = CSng((HVinADC * HADC) / 1023)
         ' The 9 to 20 V window corresponds to input ADC readings of about 382 to 847.
         If LVoltsIN < 9 Or LVoltsIN > 20 Then
@@ -130,16 +130,16 @@ Partial Public Class MainForm
         End If
         ' For example, CSET = 1023 gives 1023 * 624 / 102400 = 6.234.
         SetAmps = CSng((CSET * MaxAMPSDEC) / 102400)
-        ShuntTempADC = CInt(valhex4(Mid(Data, 65, 4)))       'Shunt Temperature A/D
-        ChargeSEC = CInt(valhex4(Mid(Data, 69, 4)))
-        AH32_L = CInt(valhex4(Mid(Data, 81, 4)))
-        AH32_H = CInt(valhex4(Mid(Data, 85, 4)))
+        ShuntTempADC = valhex4(Mid(Data, 65, 4))       'Shunt Temperature A/D
+        ChargeSEC = valhex4(Mid(Data, 69, 4))
+        AH32_L = valhex4(Mid(Data, 81, 4))
+        AH32_H = valhex4(Mid(Data, 85, 4))
         ' Joins two 16-bit words into one 32-bit count. For example, H=1 and L=0 gives 65536 /
         ' 360000 = 0.182.
         AmpHoursIN = CSng(((AH32_H * 65536) + AH32_L) / 360000)                    'Fuel Gauge
-        CellAVG = CInt(valhex4(Mid(Data, 89, 4)))            'Average cell reading
+        CellAVG = valhex4(Mid(Data, 89, 4))            'Average cell reading
         VoltsCellAVG = CSng((CellAVG * BADCMult) / 1023)
-        Fuel16 = CInt(valhex4(Mid(Data, 93, 4)))
+        Fuel16 = valhex4(Mid(Data, 93, 4))
         ' Negative readings are clamped before the range check, so they never fail the frame.
         If Fuel16 < 0 Then
             Fuel16 = 0
@@ -154,12 +154,12 @@ Partial Public Class MainForm
             Fuel16 = 1000
         End If
 
-        StartFuel16 = CInt(valhex4(Mid(Data, 97, 4)))       'Fuel Gauge adjusted Start Amp Hours
+        StartFuel16 = valhex4(Mid(Data, 97, 4))       'Fuel Gauge adjusted Start Amp Hours
         If StartFuel16 < 0 Or StartFuel16 > 1000 Then
             ValData = False
         End If
 
-        AvgAmpsADC = CInt(valhex4(Mid(Data, 101, 4)))      'Amps Reading (Average)
+        AvgAmpsADC = valhex4(Mid(Data, 101, 4))      'Amps Reading (Average)
         ' Technical view shows the instantaneous reading. Simple view shows the averaged one.
         If ShowTechnical Then
             Amps = CSng((AmpsADC * MaxAMPSDEC) / 102400)
@@ -167,8 +167,8 @@ Partial Public Class MainForm
             Amps = CSng((AvgAmpsADC * MaxAMPSDEC) / 102400)
         End If
 
-        TFlashAddr = CInt(valhex4(Mid(Data, 105, 4)))            'Last flash addr modified
-        TFlashData = CInt(valhex4(Mid(Data, 109, 4)))            'Last flash data modified (0-0xFFFF)
+        TFlashAddr = valhex4(Mid(Data, 105, 4))            'Last flash addr modified
+        TFlashData = valhex4(Mid(Data, 109, 4))            'Last flash data modified (0-0xFFFF)
         ' Sign-extends the 16-bit value, so 65535 becomes -1 and 32768 becomes -32768.
         If TFlashData > 32767 Then
             TFlashData = -65536 + TFlashData
