@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Module members are shared, so callers use them without an instance or the module name.
 ''' </summary>
-Module Module1
+Module Conversions
 
     ''' <summary>
     ''' Returns two uppercase hex digits for 0 to 255, e.g. 200 gives "C8". Outside that range the

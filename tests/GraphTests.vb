@@ -49,8 +49,8 @@ Public Class GraphTests
             V.Click("ViewGraphs")
             Assert.True(CType(V("GraphsWin"), Form).Visible)
             ' A field that a last semicolon ends.
-            Assert.Equal(2.5F, Module1("ConfigSingle", "12.6; 2.5;", CShort(1)))
-            Assert.Equal("Fast", Module1("ConfigText", "12.6; Fast;", CShort(1)))
+            Assert.Equal(2.5F, Conversions("ConfigSingle", "12.6; 2.5;", CShort(1)))
+            Assert.Equal("Fast", Conversions("ConfigText", "12.6; Fast;", CShort(1)))
         End Using
     End Sub
 

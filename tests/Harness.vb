@@ -177,9 +177,9 @@ Friend Class Viewer
 End Class
 
 Friend Module Frames
-    ''' <summary>Calls a function of the viewer's Module1, which its forms share.</summary>
-    Public Function Module1(ByVal Name As String, ByVal ParamArray Args() As Object) As Object
-        Return GetType(MainForm).Assembly.GetType("CHG4S.Module1").GetMethod(Name).Invoke(Nothing, Args)
+    ''' <summary>Calls a function of the viewer's Conversions module, which its forms share.</summary>
+    Public Function Conversions(ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Return GetType(MainForm).Assembly.GetType("CHG4S.Conversions").GetMethod(Name).Invoke(Nothing, Args)
     End Function
 
     ''' <summary>A charger frame of 116 hex characters as ConvertData reads it: each field is a

@@ -27,7 +27,7 @@ Public Class LiveTests
             Assert.Equal("72 %", V.Text("FuelOUT"))
             Assert.Equal(725, CType(V("FuelBar"), ProgressBar).Value)
             ' Eight hex digits, the first of them 8 to F.
-            Assert.Equal(&H8000012CL, Module1("valhex8", "8000012C"))
+            Assert.Equal(&H8000012CL, Conversions("valhex8", "8000012C"))
         End Using
     End Sub
 
