@@ -7,14 +7,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Windows Form Designer generated code"
-
-#End Region
-
-#Region "Vars"
-
-#End Region
-
     ''' <summary>
     ''' Windows Forms needs a single-threaded apartment: the Save and Open file dialogs and the
     ''' clipboard use COM and throw a ThreadStateException on an MTA thread. Keep this attribute on

@@ -9,10 +9,6 @@ Imports System.Math
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     '------------------------------------
     '------------------------------------
     'Process the Event Handles

@@ -5,7 +5,6 @@ Imports System.Environment
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
     Private Sub UpdateMenu()
         ViewGraphs.Checked = GraphsWin.Visible
         ViewMeter.Checked = MeterPanel.Visible
@@ -619,5 +618,4 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-#End Region
 End Class
